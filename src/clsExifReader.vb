@@ -15,7 +15,7 @@ Class clsExifReader
     ''' </summary>
     ''' <value></value>
     ''' <remarks>In addition to the value of the tag, can get the Tag Offset and Byte Array offset</remarks>
-    Default Public ReadOnly Property Tag(ByVal ExifTag As ExifTagEnum) As String
+    Default Public ReadOnly Property ExifTagValue(ByVal ExifTag As ExifTagEnum) As String
         Get
             Dim i As Integer, strRtn As String = ""
             If ExifTag = Nothing Then

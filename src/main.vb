@@ -18,7 +18,11 @@ Public Class Main
     End Sub
     Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         'This line of code will set theme for listview item (white background, etc..)
-        SetWindowTheme(ExifList.Handle, "explorer", Nothing)
+        ' Where uxtheme.dll is not to be had (Mono), the list keeps its plain look and the load goes on.
+        Try
+            SetWindowTheme(ExifList.Handle, "explorer", Nothing)
+        Catch
+        End Try
 
         '---Load exif.
         If My.Application.CommandLineArgs.Count > 0 Then
