@@ -1,6 +1,7 @@
 Imports System.Collections.ObjectModel
 Imports System.Reflection
 Imports Microsoft.VisualBasic.ApplicationServices
+Imports Tag = rEXIF.clsExifReader.ExifTagEnum
 
 ' Main and the reader share the module's ExifTemp, so the tests run one at a time.
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
@@ -19,26 +20,26 @@ Public Class MainTests
 
     Private Shared Function Photo(ByVal intel As Boolean, ByVal make As String) As String
         Dim jpeg As New TestJpeg(intel)
-        jpeg.Text(jpeg.Ifd0, &H10F, make)
-        jpeg.Text(jpeg.Ifd0, &H110, "QX1")
-        jpeg.Text(jpeg.Ifd0, &H131, "rEXIF test")
-        jpeg.Text(jpeg.Ifd0, &H132, "2026:12:15 10:20:30")
-        jpeg.Short(jpeg.Ifd1, &H103, 6)
-        jpeg.Rational(jpeg.ExifIfd, &H829A, 1, 125)
-        jpeg.Rational(jpeg.ExifIfd, &H829D, 28, 10)
-        jpeg.Short(jpeg.ExifIfd, &H8827, 200)
-        jpeg.Undefined(jpeg.ExifIfd, &H9000, {&H30, &H32, &H32, &H30})
-        jpeg.Rational(jpeg.ExifIfd, &H9201, -7, 1, 10)
-        jpeg.Rational(jpeg.ExifIfd, &H9202, 3, 1)
-        jpeg.Short(jpeg.ExifIfd, &H9207, 5)
-        jpeg.Short(jpeg.ExifIfd, &H9209, 16)
-        jpeg.Rational(jpeg.ExifIfd, &H920A, 58, 10)
-        jpeg.Undefined(jpeg.ExifIfd, &H9286, {&H41, &H53, &H43, &H49, &H49, 0, 0, 0, &H48, &H69, &H21})
-        jpeg.Short(jpeg.ExifIfd, &HA001, 1)
-        jpeg.Short(jpeg.ExifIfd, &HA002, 640)
-        jpeg.Short(jpeg.ExifIfd, &HA003, 480)
-        jpeg.Short(jpeg.ExifIfd, &HA217, 2)
-        jpeg.Undefined(jpeg.ExifIfd, &HA300, {3})
+        jpeg.Text(jpeg.Ifd0, Tag.Make, make)
+        jpeg.Text(jpeg.Ifd0, Tag.Model, "QX1")
+        jpeg.Text(jpeg.Ifd0, Tag.Software, "rEXIF test")
+        jpeg.Text(jpeg.Ifd0, Tag.DateTime, "2026:12:15 10:20:30")
+        jpeg.Short(jpeg.Ifd1, Tag.Compression, 6)
+        jpeg.Rational(jpeg.ExifIfd, Tag.ExposureTime, 1, 125)
+        jpeg.Rational(jpeg.ExifIfd, Tag.FNumber, 28, 10)
+        jpeg.Short(jpeg.ExifIfd, Tag.ISOSpeedRatings, 200)
+        jpeg.Undefined(jpeg.ExifIfd, Tag.ExifVersion, {&H30, &H32, &H32, &H30})
+        jpeg.Rational(jpeg.ExifIfd, Tag.ShutterSpeedValue, -7, 1, 10)
+        jpeg.Rational(jpeg.ExifIfd, Tag.ApertureValue, 3, 1)
+        jpeg.Short(jpeg.ExifIfd, Tag.MeteringMode, 5)
+        jpeg.Short(jpeg.ExifIfd, Tag.Flash, 16)
+        jpeg.Rational(jpeg.ExifIfd, Tag.FocalLength, 58, 10)
+        jpeg.Undefined(jpeg.ExifIfd, Tag.UserComment, {&H41, &H53, &H43, &H49, &H49, 0, 0, 0, &H48, &H69, &H21})
+        jpeg.Short(jpeg.ExifIfd, Tag.ColorSpace, 1)
+        jpeg.Short(jpeg.ExifIfd, Tag.ExifImageWidth, 640)
+        jpeg.Short(jpeg.ExifIfd, Tag.ExifImageHeight, 480)
+        jpeg.Short(jpeg.ExifIfd, Tag.SensingMethod, 2)
+        jpeg.Undefined(jpeg.ExifIfd, Tag.FileSource, {3})
         Return jpeg.Save()
     End Function
 

@@ -36,7 +36,7 @@ Friend Class TestJpeg
     End Sub
 
     Function Bytes() As Byte()
-        Dim first = Ifd0.Concat({New Object() {&H8769, 4, 1, Nothing}}).ToList()
+        Dim first = Ifd0.Concat({New Object() {clsExifReader.ExifTagEnum.ExifOffset, 4, 1, Nothing}}).ToList()
         Dim ifd1Offset = 8 + 6 + 12 * first.Count, exifOffset = ifd1Offset + 6 + 12 * Ifd1.Count
         Dim dataOffset = exifOffset + 6 + 12 * ExifIfd.Count
         Dim tiff As New List(Of Byte)(Encoding.ASCII.GetBytes(If(intel, "II", "MM")))
