@@ -206,6 +206,7 @@ Class clsExifReader
         ' using file picfile, load the exif tags
         ' Exif data is loaded into the global byte array "ExifTemp"
         If InspectByteArray() = False Then IsLoaded = False : Return False
+        IsLoaded = True ' a parse error while the tags are read sets it back to False
         strCurrFile = picFile
         Call subRtoLTest() ' get boRL value
         '
@@ -220,17 +221,17 @@ Class clsExifReader
         '
         ' load [stage] the tags
         ReDim aryIFDDir(-1)
+        Offset2ExifSubIFD = 0 ' a photo without an Exif sub-IFD must not follow the previous photo's
         GetTags(Offset2TIFF + Offset2IFD0)
 
-        IsLoaded = True
-        Return True
+        Return IsLoaded
     End Function
 #End Region
 
     Private Function InspectByteArray() As Boolean
         Dim i As Integer
         ' general housekeeping
-        If ExifTemp(0) <> 255 And ExifTemp(1) <> 216 Then Return False ' X'FF D8 = JPEG SOI = start of image
+        If UBound(ExifTemp) < 1 OrElse ExifTemp(0) <> 255 OrElse ExifTemp(1) <> 216 Then Return False ' X'FF D8 = JPEG SOI = start of image
         ' need to find X'FF E1' in the byte array (E0 & E1 are the only APP0 & APP1 markers)
         For i = 2 To UBound(ExifTemp) - 1
             If ExifTemp(i) = 255 And ExifTemp(i + 1) = 225 Then Offset2APP1 = i : Exit For
@@ -372,10 +373,10 @@ Class clsExifReader
                                     BytesPerValue = 2
                                     If (.TagCount * BytesPerValue) <= 4 Then ' stored in place
                                         .Value = CStr(BitConverter.ToUInt16(ExifTemp, Offset + 2 + (i - 1) * 12 + 8))
-                                    Else ' stored as pointer, not yet tested, but should work (code from V_Reader.VBP\modView_681.bas
+                                    Else ' stored as pointer
                                         .Offset_To_Value = System.BitConverter.ToInt32(ExifTemp, Offset + 2 + (i - 1) * 12 + 8)
                                         For ArrayIndex = 0 To .TagCount - 1
-                                            .Value &= ExifTemp(Offset2TIFF + .Offset_To_Value + ArrayIndex)
+                                            .Value &= BitConverter.ToUInt16(ExifTemp, Offset2TIFF + .Offset_To_Value + ArrayIndex * BytesPerValue) & " "
                                         Next
                                     End If
 
@@ -390,7 +391,7 @@ Class clsExifReader
                                     Else ' stored as pointer
                                         .Offset_To_Value = BitConverter.ToInt32(ExifTemp, Offset + 2 + (i - 1) * 12 + 8)
                                         For ArrayIndex = 0 To .TagCount - 1
-                                            .Value &= ExifTemp(Offset2TIFF + .Offset_To_Value + ArrayIndex)
+                                            .Value &= BitConverter.ToInt32(ExifTemp, Offset2TIFF + .Offset_To_Value + ArrayIndex * BytesPerValue) & " "
                                         Next
                                     End If
 
@@ -458,7 +459,7 @@ Class clsExifReader
                                         .Offset_To_Value = fnBA2Nbr(Offset + 2 + (i - 1) * 12 + 8, 4, True)
                                         .Value = "Hex: "
                                         For ArrayIndex = 0 To .TagCount - 1
-                                            .Value &= ExifTemp(Offset2TIFF + .Offset_To_Value + ArrayIndex)
+                                            .Value &= Hex(ExifTemp(Offset2TIFF + .Offset_To_Value + ArrayIndex)) & " "
                                         Next
                                     End If
 
@@ -528,15 +529,14 @@ Class clsExifReader
                                     BytesPerValue = 2
                                     If (.TagCount * BytesPerValue) <= 4 Then ' stored in place
                                         .Value = fnBA2Nbr(Offset + 2 + (i - 1) * 12 + 8, 2, True)
-                                    Else ' stored as pointer, not yet tested, but should work (code from V_Reader.VBP\modView_681.bas
+                                    Else ' stored as pointer
                                         .Offset_To_Value = fnBA2Nbr(Offset + 2 + (i - 1) * 12 + 8, 4, True)
-                                        For ArrayIndex = .TagCount - 1 To 0 Step -1
-                                            .Value &= CStr(ExifTemp(Offset2TIFF + .Offset_To_Value + ArrayIndex))
+                                        For ArrayIndex = 0 To .TagCount - 1
+                                            .Value &= fnBA2Nbr(Offset2TIFF + .Offset_To_Value + ArrayIndex * BytesPerValue, 2, True) & " "
                                         Next
                                     End If
 
                                 Case ExifFormatEnum.fmtLONG, ExifFormatEnum.fmtSLONG  ' .Data_Format = 4
-                                    ' !! NOT YET DEBUGGED
                                     'long = unsigned 32-bit:
                                     '       0 to (2^32) - 1 = 4294967295
                                     'sshort = signed 32-bit:
@@ -547,7 +547,7 @@ Class clsExifReader
                                     Else
                                         .Offset_To_Value = fnBA2Nbr(Offset + 2 + (i - 1) * 12 + 8, 4, True)
                                         For ArrayIndex = 0 To .TagCount - 1
-                                            .Value &= CStr(ExifTemp(Offset2TIFF + .Offset_To_Value + ArrayIndex))
+                                            .Value &= fnBA2Nbr(Offset2TIFF + .Offset_To_Value + ArrayIndex * BytesPerValue, 4, True) & " "
                                         Next
                                     End If
 
@@ -592,6 +592,7 @@ Class clsExifReader
 
         Catch exc As Exception
             MessageBox.Show(exc.Message & ControlChars.NewLine & exc.ToString() & ControlChars.NewLine & "File: " & strCurrFile, "Read Exif Tags", MessageBoxButtons.OK, MessageBoxIcon.Stop)
+            IsLoaded = False
         End Try
 
     End Sub
@@ -627,6 +628,7 @@ Class clsExifReader
             Return nbr
         Catch exc As Exception
             MessageBox.Show(exc.Message & ControlChars.NewLine & exc.ToString() & "File: " & strCurrFile & ControlChars.NewLine & "# of bytes: " & NumBytes & "  L-to-R: " & boLR, "Parse Exif Data", MessageBoxButtons.OK, MessageBoxIcon.Stop)
+            IsLoaded = False
             Return 0
         End Try ' fnBA2Nbr
 

@@ -30,9 +30,13 @@ Public Class Main
             ' last one's rows stay visible.
             For Each URLs As String In My.Application.CommandLineArgs
                 imgfile = URLs
-                ' ReadAllBytes throws if the path is missing or cannot be read, and that happens
-                ' before LoadEXIF is reached.
-                ExifTemp = My.Computer.FileSystem.ReadAllBytes(URLs)
+                ' A path that is missing or cannot be read loads as an empty file, so it gets the
+                ' banner.
+                Try
+                    ExifTemp = My.Computer.FileSystem.ReadAllBytes(URLs)
+                Catch
+                    ExifTemp = New Byte() {}
+                End Try
                 LoadEXIF()
             Next
         Else

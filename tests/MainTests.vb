@@ -63,9 +63,21 @@ Public Class MainTests
     End Sub
 
     <Fact>
-    Public Sub ShowsTheBannerForAFileThatIsNotAnImage()
+    Public Sub ListsAPhotoWithoutAnExifSubIfdAfterOneWithIt()
+        Dim jpeg As New TestJpeg(True)
+        jpeg.Text(jpeg.Ifd0, Tag.Make, "Acme")
+        Using form = Start(Photo(True, "Other"), jpeg.Save())
+            Assert.Contains("Make|Acme", form.ExifList.Items.Cast(Of ListViewItem).Select(Function(item) item.Text & "|" & item.SubItems(1).Text))
+            Assert.False(form.InfoPanel.Visible)
+        End Using
+    End Sub
+
+    <Theory>
+    <InlineData("plain text")>
+    <InlineData("")>
+    Public Sub ShowsTheBannerForAFileThatIsNotAnImage(ByVal content As String)
         Dim file = IO.Path.GetTempFileName()
-        IO.File.WriteAllText(file, "plain text")
+        IO.File.WriteAllText(file, content)
         Using form = Start(file)
             Assert.True(form.InfoPanel.Visible)
             Assert.Equal("Error when loading, probably this is a not image file.", form.infotext.Text)

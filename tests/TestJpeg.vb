@@ -3,7 +3,7 @@ Imports System.Text
 
 ''' <summary>
 ''' Builds a small JPEG file whose Exif block is written in Intel (II) or Motorola (MM) byte order, for
-''' the tests: IFD0, IFD1 and the Exif sub-IFD that IFD0's ExifOffset tag points to.
+''' the tests: IFD0, IFD1 and, where it holds tags, the Exif sub-IFD that IFD0's ExifOffset tag points to.
 ''' </summary>
 Friend Class TestJpeg
     Private ReadOnly intel As Boolean
@@ -36,7 +36,8 @@ Friend Class TestJpeg
     End Sub
 
     Function Bytes() As Byte()
-        Dim first = Ifd0.Concat({New Object() {clsExifReader.ExifTagEnum.ExifOffset, 4, 1, Nothing}}).ToList()
+        Dim first = Ifd0.ToList()
+        If ExifIfd.Count > 0 Then first.Add(New Object() {clsExifReader.ExifTagEnum.ExifOffset, 4, 1, Nothing})
         Dim ifd1Offset = 8 + 6 + 12 * first.Count, exifOffset = ifd1Offset + 6 + 12 * Ifd1.Count
         Dim dataOffset = exifOffset + 6 + 12 * ExifIfd.Count
         Dim tiff As New List(Of Byte)(Encoding.ASCII.GetBytes(If(intel, "II", "MM")))
