@@ -28,12 +28,12 @@ Public Class Main
         If My.Application.CommandLineArgs.Count > 0 Then
             ' Each argument overwrites imgfile and reloads the list. With several files, only the
             ' last one's rows stay visible.
-            For Each URLs As String In My.Application.CommandLineArgs
-                imgfile = URLs
+            For Each picFile As String In My.Application.CommandLineArgs
+                imgfile = picFile
                 ' A path that is missing or cannot be read loads as an empty file, so it gets the
                 ' banner.
                 Try
-                    ExifTemp = My.Computer.FileSystem.ReadAllBytes(URLs)
+                    ExifTemp = My.Computer.FileSystem.ReadAllBytes(picFile)
                 Catch
                     ExifTemp = New Byte() {}
                 End Try
