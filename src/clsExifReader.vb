@@ -260,7 +260,7 @@ Class clsExifReader
     Private Sub GetTags(ByRef Offset As Integer)
         Dim ArrayIndex As Integer, TagCount As Integer, aryIFDIndex As Integer
         Dim i As Integer, tmp32 As Int32
-        Dim BytesPerValue As Integer ' BytesPerComponent as BytesPerValue
+        Dim BytesPerValue As Integer
         Dim boHasProcessedSubIFD As Boolean ' processed IFDSub (exif), now need Interop SubIFD
         Dim visitedIFDs As New System.Collections.Generic.HashSet(Of Integer) ' IFD offsets already read
 
@@ -330,7 +330,7 @@ Class clsExifReader
                                             .Value &= Chr(ExifTemp(Offset2TIFF + .Offset_To_Value + ArrayIndex))
                                         Next ' ArrayIndex
                                         .TagOffset = Offset2TIFF + .Offset_To_Value
-                                        If Asc(Chr(ExifTemp(Offset2TIFF + .Offset_To_Value + tmp32 - 1))) <> 0 Then .Value &= Chr(ExifTemp(Offset2TIFF + .Offset_To_Value + tmp32 - 1))
+                                        If ExifTemp(Offset2TIFF + .Offset_To_Value + tmp32 - 1) <> 0 Then .Value &= Chr(ExifTemp(Offset2TIFF + .Offset_To_Value + tmp32 - 1))
                                     End If
 
                                 Case ExifFormatEnum.fmtUNDEFINED
@@ -486,7 +486,7 @@ Class clsExifReader
                                             .Value &= Chr(ExifTemp(Offset2TIFF + .Offset_To_Value + ArrayIndex))
                                         Next ' ArrayIndex
                                         .TagOffset = Offset2TIFF + .Offset_To_Value
-                                        If Asc(Chr(ExifTemp(Offset2TIFF + .Offset_To_Value + tmp32 - 1))) <> 0 Then .Value &= Chr(ExifTemp(Offset2TIFF + .Offset_To_Value + tmp32 - 1))
+                                        If ExifTemp(Offset2TIFF + .Offset_To_Value + tmp32 - 1) <> 0 Then .Value &= Chr(ExifTemp(Offset2TIFF + .Offset_To_Value + tmp32 - 1))
                                     End If
 
                                 Case ExifFormatEnum.fmtUNDEFINED
