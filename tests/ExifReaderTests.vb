@@ -1,3 +1,5 @@
+Imports Tag = rEXIF.clsExifReader.ExifTagEnum
+
 Public Class ExifReaderTests
     <Theory>
     <InlineData(New Byte() {&H47, &H49, &H46, &H38, &H39, &H61})>
@@ -10,13 +12,13 @@ Public Class ExifReaderTests
     End Sub
 
     <Theory>
-    <InlineData(True, &H9101, New Byte() {1, 2, 3, 0}, "Y-Cb-Cr")>
-    <InlineData(False, &H9101, New Byte() {1, 2, 3, 0}, "Y-Cb-Cr")>
-    <InlineData(False, &H9101, New Byte() {4, 5, 6, 0}, "R-G-B")>
-    <InlineData(True, &H9101, New Byte() {0, 0, 0, 0}, "Unknown components config")>
-    <InlineData(False, &HA300, New Byte() {1}, "Unknown file source")>
-    <InlineData(True, &H9286, New Byte() {&H55, &H4E, &H49, &H43, &H4F, &H44, &H45, 0, &H48, &H69, 0, 0}, "Hi")>
-    <InlineData(False, &H9286, New Byte() {&H55, &H4E, &H49, &H43, &H4F, &H44, &H45, 0, &H48, &H69, 0, 0}, "Hi")>
+    <InlineData(True, Tag.ComponentsConfiguration, New Byte() {1, 2, 3, 0}, "Y-Cb-Cr")>
+    <InlineData(False, Tag.ComponentsConfiguration, New Byte() {1, 2, 3, 0}, "Y-Cb-Cr")>
+    <InlineData(False, Tag.ComponentsConfiguration, New Byte() {4, 5, 6, 0}, "R-G-B")>
+    <InlineData(True, Tag.ComponentsConfiguration, New Byte() {0, 0, 0, 0}, "Unknown components config")>
+    <InlineData(False, Tag.FileSource, New Byte() {1}, "Unknown file source")>
+    <InlineData(True, Tag.UserComment, New Byte() {&H55, &H4E, &H49, &H43, &H4F, &H44, &H45, 0, &H48, &H69, 0, 0}, "Hi")>
+    <InlineData(False, Tag.UserComment, New Byte() {&H55, &H4E, &H49, &H43, &H4F, &H44, &H45, 0, &H48, &H69, 0, 0}, "Hi")>
     Public Sub DecodesUndefinedTags(ByVal intel As Boolean, ByVal tag As Integer, ByVal value As Byte(), ByVal expected As String)
         ' UserComment drops its 8-byte charset prefix and the padding after the text.
         Dim jpeg As New TestJpeg(intel)
