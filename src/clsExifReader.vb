@@ -205,6 +205,7 @@ Class clsExifReader
     Public Function ExifLoad(ByVal picFile As String) As Boolean
         ' using file picfile, load the exif tags
         ' Exif data is loaded into the global byte array "ExifTemp"
+        Offset2APP1 = 0 : Offset2ExifSubIFD = 0 ' offsets found in the previous photo must not carry over
         If InspectByteArray() = False Then IsLoaded = False : Return False
         IsLoaded = True ' a parse error while the tags are read sets it back to False
         strCurrFile = picFile
@@ -221,7 +222,6 @@ Class clsExifReader
         '
         ' load [stage] the tags
         ReDim aryIFDDir(-1)
-        Offset2ExifSubIFD = 0 ' a photo without an Exif sub-IFD must not follow the previous photo's
         GetTags(Offset2TIFF + Offset2IFD0)
 
         Return IsLoaded

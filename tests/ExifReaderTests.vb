@@ -6,9 +6,13 @@ Public Class ExifReaderTests
     <InlineData(New Byte() {&HFF, &HD8, &HFF, &HE0, 0, 2, &HFF, &HD9})>
     <InlineData(New Byte() {&HFF, &HD8, &HFF, &HE1, 0, 8, &H68, &H74, &H74, &H70, 0, 0, &HFF, &HD9})>
     Public Sub RefusesAFileWithoutAnExifBlock(ByVal file As Byte())
-        ' Not a JPEG, a JPEG without APP1, and an APP1 block that holds something else than Exif.
+        ' Not a JPEG, a JPEG without APP1, and an APP1 block that holds something else than Exif,
+        ' each read by a reader that has just read a photo, as Main reuses its reader.
+        Dim reader As New clsExifReader
+        ExifTemp = New TestJpeg(True).Bytes()
+        reader.ExifLoad("first.jpg")
         ExifTemp = file
-        Assert.False(New clsExifReader().ExifLoad("photo.jpg"))
+        Assert.False(reader.ExifLoad("photo.jpg"))
     End Sub
 
     <Theory>
